@@ -47,30 +47,28 @@ Public Class WebBrowser
         End Try
         Dim page As New HtmlAgilityPack.HtmlDocument()
         page.LoadHtml(html)
-        Dim titleNode = page.DocumentNode.SelectSingleNode("//title")
-        title = If(titleNode Is Nothing, "", HtmlAgilityPack.HtmlEntity.DeEntitize(titleNode.InnerText))
-        loaded = New HtmlDocument(page.DocumentNode)
+        Dim parsed As New HtmlDocument(page.DocumentNode)
+        Dim titles = parsed.GetElementsByTagName("title")
+        title = If(titles.Count = 0, "", titles(0).InnerText)
+        loaded = parsed
         loading = False
     End Sub
 End Class
 
+' The document is read as its root element, with the body beside.
 Public Class HtmlDocument
-    Private ReadOnly root As HtmlAgilityPack.HtmlNode
+    Inherits HtmlElement
 
     Friend Sub New(ByVal root As HtmlAgilityPack.HtmlNode)
-        Me.root = root
+        MyBase.New(root)
     End Sub
 
     Public ReadOnly Property Body() As HtmlElement
         Get
-            Dim node = root.SelectSingleNode("//body")
-            Return If(node Is Nothing, Nothing, New HtmlElement(node))
+            Dim bodies = GetElementsByTagName("body")
+            Return If(bodies.Count = 0, Nothing, bodies(0))
         End Get
     End Property
-
-    Public Function GetElementsByTagName(ByVal tagName As String) As HtmlElementCollection
-        Return New HtmlElementCollection(root.Descendants(tagName))
-    End Function
 End Class
 
 Public Class HtmlElementCollection

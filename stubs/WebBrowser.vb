@@ -6,7 +6,6 @@
 Public Class WebBrowser
     Private loading As Boolean
     Private loaded As HtmlDocument
-    Private title As String
 
     Public ReadOnly Property IsBusy() As Boolean
         Get
@@ -22,7 +21,8 @@ Public Class WebBrowser
 
     Public ReadOnly Property DocumentTitle() As String
         Get
-            Return title
+            Dim titles = loaded.GetElementsByTagName("title")
+            Return If(titles.Count = 0, "", titles(0).InnerText)
         End Get
     End Property
 
@@ -47,10 +47,7 @@ Public Class WebBrowser
         End Try
         Dim page As New HtmlAgilityPack.HtmlDocument()
         page.LoadHtml(html)
-        Dim parsed As New HtmlDocument(page.DocumentNode)
-        Dim titles = parsed.GetElementsByTagName("title")
-        title = If(titles.Count = 0, "", titles(0).InnerText)
-        loaded = parsed
+        loaded = New HtmlDocument(page.DocumentNode)
         loading = False
     End Sub
 End Class

@@ -83,6 +83,9 @@ Public Class Form1
         ' Measures with the Graphics still held from before, so the bitmap can be sized before it
         ' is created. On the first call that Graphics comes from tempControl.
         WebPageTextLength = CInt(Message.MeasureString(WebPageText, myFont).Width)
+        ' The previous headline's Graphics and bitmap are done with once the new size is known.
+        Message.Dispose()
+        If MessageBitmap IsNot Nothing Then MessageBitmap.Dispose()
         MessageBitmap = New Bitmap(WebPageTextLength + 1200, 40)
         Message = Graphics.FromImage(MessageBitmap)
         Message.Clear(Color.Black)

@@ -143,14 +143,14 @@ Public Class Form1
     End Sub
 
     Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick
-        If (e.Button() = Windows.Forms.MouseButtons.Left) Then
+        If (e.Button = Windows.Forms.MouseButtons.Left) Then
             If (WebPageLink <> "") Then
                 ' Opens in a new window, so the loaded page and WebPageTables stay in place.
                 YahooNews.Navigate(WebPageLink, True)
             End If
-        ElseIf (e.Button() = Windows.Forms.MouseButtons.Right) Then
+        ElseIf (e.Button = Windows.Forms.MouseButtons.Right) Then
             Dialog1.ShowDialog()
-        ElseIf (e.Button() = Windows.Forms.MouseButtons.Middle) Then
+        ElseIf (e.Button = Windows.Forms.MouseButtons.Middle) Then
             YahooNews.Navigate("http://www.yahoo.co.jp/", True)
         End If
     End Sub
